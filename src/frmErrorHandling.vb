@@ -63,6 +63,7 @@ Public Class frmErrorHandling
                         ' Present error info
                         sMessage = sMessage & _
                             vbCrLf & "Step " & oStep.Name & " failed, error: " & sErrorNumConv(lErrCode) & vbCrLf & sDescription & vbCrLf
+                        MessageBox.Show(sMessage)
                     End If
                 End If
 
