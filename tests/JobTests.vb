@@ -1,5 +1,3 @@
-Imports System.Runtime.InteropServices
-
 ''' <summary>Each job run through its form as the main window opens it, against the server.</summary>
 Public Class JobTests
     Private Const Stores = "SELECT stor_id FROM pubs.stores ORDER BY stor_id"

@@ -1,5 +1,3 @@
-Imports MySqlConnector
-
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>Drives the program as a person does, and reads the server as its owner.</summary>

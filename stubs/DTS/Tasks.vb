@@ -1,6 +1,5 @@
 ' Stand-in for the DTS Package Object Library: the task classes a package runs, and the
 ' connections to the MariaDB server that stands in for SQL Server.
-Imports ExcelDataReader
 
 ''' <summary>The task object of a Task; the step that names it runs Execute.</summary>
 Public MustInherit Class CustomTask
