@@ -41,8 +41,8 @@ Public Class frmImportExcelusingDTS
             dtsPackage.FailOnError = True
             Dim objGlobalVariable As DTS.GlobalVariable
             ' Removes the saved global variables so that FileName is the only one passed to the
-            ' package.
-            For Each objGlobalVariable In dtsPackage.GlobalVariables
+            ' package; a copy is enumerated, as removing from the live collection skips variables.
+            For Each objGlobalVariable In dtsPackage.GlobalVariables.Cast(Of DTS.GlobalVariable).ToList()
                 dtsPackage.GlobalVariables.Remove(objGlobalVariable.Name)
             Next
             'adding a global variable named 'FileName' to pass the

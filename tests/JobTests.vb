@@ -26,6 +26,22 @@ Public Class JobTests
     End Sub
 
     <Fact>
+    Sub ImportExcelReplacesEverySavedVariable()
+        Dim file = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "DTSPakages", "Import_Stores_DTS.dts")
+        Dim package = IO.File.ReadAllText(file)
+        IO.File.WriteAllText(file, package.Replace("<GlobalVariable ", "<GlobalVariable Name=""Owner"" Value=""dbo"" /><GlobalVariable "))
+        Try
+            Dim form = Open("Import Excel File Using DTS")
+            form.Controls("txtFile").Text = OwnWorkbook()
+            Assert.EndsWith(": Data Imported Successfully.", Click(form, "cmdUpload").Single())
+            Assert.Equal({"8042", "8043"}, Sql(Stores))
+            form.Close()
+        Finally
+            IO.File.WriteAllText(file, package)
+        End Try
+    End Sub
+
+    <Fact>
     Sub ImportExcelWithMissingFileRunsNothing()
         Dim form = Open("Import Excel File Using DTS")
         form.Controls("txtFile").Text = OwnWorkbook() & ".missing"

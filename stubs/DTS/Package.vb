@@ -181,9 +181,14 @@ End Class
 Public Class GlobalVariables
     Inherits List(Of GlobalVariable)
 
-    ' Enumerates a copy, so that variables can be removed inside For Each.
-    Public Shadows Function GetEnumerator() As IEnumerator
-        Return ToArray().GetEnumerator()
+    ' Enumerates by position over the live list, as the library's collections do, so a variable
+    ' removed inside For Each makes the next one be skipped.
+    Public Shadows Iterator Function GetEnumerator() As IEnumerator
+        Dim i = 0
+        While i < Count
+            Yield Me(i)
+            i += 1
+        End While
     End Function
 
     Public Overloads Sub Remove(ByVal Name As String)
@@ -191,6 +196,7 @@ Public Class GlobalVariables
     End Sub
 
     Public Sub AddGlobalVariable(ByVal Name As String, ByVal Value As Object)
+        If Exists(Function(v) v.Name = Name) Then Throw New COMException("Global variable '" & Name & "' already exists.")
         Add(New GlobalVariable With {.Name = Name, .Value = Value})
     End Sub
 End Class
