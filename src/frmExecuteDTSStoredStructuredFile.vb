@@ -39,11 +39,13 @@ Public Class frmExecuteDTSStoredStructuredFile
         pkg.Tasks.Add(t)
 
         ' Execute the package
-        pkg.Execute()
-
-        taskCustomTask = Nothing
-        t = Nothing
-        s = Nothing
-        pkg.UnInitialize()
+        Try
+            pkg.Execute()
+        Finally
+            taskCustomTask = Nothing
+            t = Nothing
+            s = Nothing
+            pkg.UnInitialize()
+        End Try
     End Sub
 End Class

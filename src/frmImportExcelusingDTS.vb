@@ -50,9 +50,6 @@ Public Class frmImportExcelusingDTS
             dtsPackage.GlobalVariables.AddGlobalVariable("FileName", FILENAME)
             'we will execute the package here
             dtsPackage.Execute()
-            'clean up the memory
-            dtsPackage.UnInitialize()
-            dtsPackage = Nothing
             ' Shown only when Execute raised no error, because FailOnError is set.
             MsgBox("Data Imported Successfully.", MsgBoxStyle.Information)
         Catch comex As System.Runtime.InteropServices.COMException
@@ -60,6 +57,10 @@ Public Class frmImportExcelusingDTS
             MessageBox.Show(comex.Message, "Error!!!", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Error!!!", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            'clean up the memory
+            dtsPackage.UnInitialize()
+            dtsPackage = Nothing
         End Try
         
     End Sub
