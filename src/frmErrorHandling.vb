@@ -17,7 +17,7 @@ Public Class frmErrorHandling
     ''' under the program folder, and lists the steps that failed.
     ''' </summary>
     Private Sub RunPackage()
-        Dim pkg As DTS.Package2 = CType(New DTS.PackageClass(), DTS.Package2)
+        Dim pkg As DTS.Package2 = New DTS.PackageClass()
         ' With FailOnError set, Execute throws when a step fails, which sends control to the Catch
         ' that lists the failed steps.
         pkg.FailOnError = True
@@ -25,7 +25,6 @@ Public Class frmErrorHandling
         Dim s As DTS.Step = pkg.Steps.New()
         Dim t As DTS.Task = pkg.Tasks.[New]("DTSExecutePackageTask")
         Dim taskCustomTask As DTS.ExecutePackageTask = CType(t.CustomTask, DTS.ExecutePackageTask)
-        taskCustomTask = CType(t.CustomTask, DTS.ExecutePackageTask)
         'path for DTS package (current directory/ file path)
         With taskCustomTask
             ' The path is built from the program folder, so it does not depend on the current

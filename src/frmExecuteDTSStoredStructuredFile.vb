@@ -17,7 +17,7 @@ Public Class frmExecuteDTSStoredStructuredFile
     ''' program folder.
     ''' </summary>
     Private Sub RunPackage()
-        Dim pkg As DTS.Package2 = CType(New DTS.PackageClass(), DTS.Package2)
+        Dim pkg As DTS.Package2 = New DTS.PackageClass()
         ' A failing step makes Execute throw, and btnUpload_Click shows the message.
         pkg.FailOnError = True
 
