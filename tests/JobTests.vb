@@ -1,6 +1,7 @@
 ''' <summary>Each job run through its form as the main window opens it, against the server.</summary>
 Public Class JobTests
     Private Const Stores = "SELECT stor_id FROM pubs.stores ORDER BY stor_id"
+    Private ReadOnly PackageFile As String = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "DTSPakages", "Import_Stores_DTS.dts")
 
     Public Sub New()
         Sql("DELETE FROM pubs.stores")
@@ -27,9 +28,8 @@ Public Class JobTests
 
     <Fact>
     Sub ImportExcelReplacesEverySavedVariable()
-        Dim file = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "DTSPakages", "Import_Stores_DTS.dts")
-        Dim package = IO.File.ReadAllText(file)
-        IO.File.WriteAllText(file, package.Replace("<GlobalVariable ", "<GlobalVariable Name=""Owner"" Value=""dbo"" /><GlobalVariable "))
+        Dim package = IO.File.ReadAllText(PackageFile)
+        IO.File.WriteAllText(PackageFile, package.Replace("<GlobalVariable ", "<GlobalVariable Name=""Owner"" Value=""dbo"" /><GlobalVariable "))
         Try
             Dim form = Open("Import Excel File Using DTS")
             form.Controls("txtFile").Text = OwnWorkbook()
@@ -37,7 +37,7 @@ Public Class JobTests
             Assert.Equal({"8042", "8043"}, Sql(Stores))
             form.Close()
         Finally
-            IO.File.WriteAllText(file, package)
+            IO.File.WriteAllText(PackageFile, package)
         End Try
     End Sub
 
@@ -78,7 +78,7 @@ Public Class JobTests
 
     <Fact>
     Sub StoredOnServerRunsStoredPackageAndDisablesStart()
-        Dim package = IO.File.ReadAllText(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "DTSPakages", "Import_Stores_DTS.dts"))
+        Dim package = IO.File.ReadAllText(PackageFile)
         Sql("REPLACE INTO msdb.sysdtspackages VALUES ('YourDTSPackageName', @p0)", package.Replace("stores.xls", OwnWorkbook()))
         Dim form = Open("Execute DTS Stored on Server")
         Assert.Equal({": Action completed"}, Click(form, "btnUpload"))
